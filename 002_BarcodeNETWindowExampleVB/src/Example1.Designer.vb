@@ -428,11 +428,11 @@ Partial Class Example1
         '
         Me.BarcodeNETWindows1.BarcodeColor = System.Drawing.Color.Black
         Me.BarcodeNETWindows1.BarcodeText = "BarcodeNET"
-        Me.BarcodeNETWindows1.BarcodeType = ValviNex.BARCODE_TYPE.BARCODE_CODE128B
+        Me.BarcodeNETWindows1.BarcodeType = ValviNex.BARCODE_TYPE.CODE128
         Me.BarcodeNETWindows1.BarHeight = 60
         Me.BarcodeNETWindows1.BarWidth = 1
         Me.BarcodeNETWindows1.CustomText = ""
-        Me.BarcodeNETWindows1.ExceptionType = ValviNex.EXCEPTION_TYPE.ExceptionType0
+        Me.BarcodeNETWindows1.ExceptionType = ValviNex.EXCEPTION_TYPE.NO_EXCEPTION
         Me.BarcodeNETWindows1.FileFormat = ValviNex.FILE_FORMAT.GIF
         Me.BarcodeNETWindows1.IncludeChecksumDigit = True
         Me.BarcodeNETWindows1.Location = New System.Drawing.Point(48, 80)

@@ -175,6 +175,10 @@ Public Class Example1
         BarcodeNETWindows1.RotateAngle = CType(TypeDescriptor.GetConverter(GetType(ROTATE_ANGLE)).ConvertFromString(DirectCast(sender, ComboBox).SelectedItem.ToString()), ROTATE_ANGLE)
     End Sub
 
+    Private Sub comboBox6_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles comboBox6.SelectedIndexChanged
+        BarcodeNETWindows1.ExceptionType = CType(TypeDescriptor.GetConverter(GetType(EXCEPTION_TYPE)).ConvertFromString(DirectCast(sender, ComboBox).SelectedItem.ToString()), EXCEPTION_TYPE)
+    End Sub
+
     Private Sub BarWidth_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles BarWidth.KeyUp
         Try
             ' Text that CInt cannot convert leaves the previous width in place. Decimal text is

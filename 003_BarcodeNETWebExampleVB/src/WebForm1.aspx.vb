@@ -135,9 +135,9 @@ Public Class WebForm1
         Try
             SetValue()
 
-            BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.bmp", ValviNex.FILE_FORMAT.FILE_BMP)
-            BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.jpg", ValviNex.FILE_FORMAT.FILE_JPG)
-            BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.png", ValviNex.FILE_FORMAT.FILE_PNG)
+            BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.bmp", ValviNex.FILE_FORMAT.BMP)
+            BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.jpg", ValviNex.FILE_FORMAT.JPG)
+            BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.png", ValviNex.FILE_FORMAT.PNG)
 
             BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test2.gif")
             Label1.Text = "Success save to current directory"

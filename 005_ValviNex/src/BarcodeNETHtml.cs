@@ -7,6 +7,7 @@ using System.Web.UI.Design;
 using System.Reflection;
 using System.ComponentModel.Design;
 using System.Drawing;
+using ValviNex.Barcode.Graphic;
 
 internal class resfinder
 {
@@ -23,7 +24,7 @@ namespace ValviNex
 		#region Private Property
 
 		private System.Drawing.Color barcodeColor;
-		private EXCEPTION_TYPE exceptionType = EXCEPTION_TYPE.THROW;
+		private EXCEPTION_TYPE exceptionType = EXCEPTION_TYPE.THROW_EXCEPTION;
 		private bool silentMode = false;
 		private bool includeChecksumDigit = true;
 		private string supplementalText = "";

@@ -9,6 +9,7 @@ using System.Drawing.Imaging;
 using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.UI.Design;
+using ValviNex.Barcode.Graphic;
 
 internal class resfinder
 {
@@ -28,7 +29,7 @@ namespace ValviNex
 	[DefaultProperty("BarcodeText"), DefaultEvent("BARCODE_TYPEChanged")]
 	public class BarcodeNETWeb : System.Web.UI.Control
 	{
-		private EXCEPTION_TYPE exceptionType = EXCEPTION_TYPE.NONE;
+		private EXCEPTION_TYPE exceptionType = EXCEPTION_TYPE.NO_EXCEPTION;
 		private System.Drawing.Color barcodeColor;
 		private bool includeChecksumDigit = true;
 		private FILE_FORMAT fileFormat;
@@ -37,7 +38,8 @@ namespace ValviNex
 		private BARCODE_TYPE barcodeType;
 		private string barcodeText;
 		private string supplementalText = "";
-		private SUPPLEMENTAL_TEXT_STYLE supplementalTextStyle = SUPPLEMENTAL_TEXT_STYLE.NONE;
+		private SUPPLEMENTAL_TEXT_STYLE supplementalTextStyle = SUPPLEMENTAL_TEXT_STYLE.WITHOUT_TEXT;
+		private int supplementalTextSeparationDistance = 9;
 		private string customText;
 		private Font textFont = new Font("Arail",8);
 		private Color textColor;
@@ -217,6 +219,20 @@ namespace ValviNex
 			}
 		}
 
+		[Browsable(true), Category("BarcodeNET_Layout"),
+		 Description("Gap between the barcode and its supplemental barcode, in bar widths")]
+		public int SupplementalTextSeparationDistance
+		{
+			get
+			{
+				return supplementalTextSeparationDistance;
+			}
+			set
+			{
+				supplementalTextSeparationDistance = value;
+			}
+		}
+
 		[Browsable(true), Bindable(true), Category("BarcodeNET_Core"),
 		Description("User defind text")]
 		public string CustomText
@@ -344,6 +360,7 @@ namespace ValviNex
 			objBarcodeGraphicEngine.ExceptionType = exceptionType;
 			objBarcodeGraphicEngine.SupplementalText = supplementalText;
 			objBarcodeGraphicEngine.SupplementalTextStyle = supplementalTextStyle;
+			objBarcodeGraphicEngine.SupplementalTextSeparationDistance = supplementalTextSeparationDistance;
 
 			return objBarcodeGraphicEngine;
 		}

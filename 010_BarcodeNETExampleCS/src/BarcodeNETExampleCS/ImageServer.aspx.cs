@@ -39,6 +39,7 @@ namespace BarcodeNETexampleCS
 		/// </summary>
 		private void InitializeComponent()
 		{    
+			this.BarcodeNETWeb1.Load += new System.EventHandler(this.BarcodeNETWeb1_Load);
 			this.Load += new System.EventHandler(this.Page_Load);
 
 		}

@@ -166,9 +166,9 @@ namespace BarcodeNETWebExampleCS
 			{
 				SetValue();
 				// All four files go to the application's physical root folder.
-				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test.bmp", FILE_FORMAT.bmp);
-				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test.jpg", FILE_FORMAT.jpeg);
-				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test.png", FILE_FORMAT.png);
+				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test.bmp", FILE_FORMAT.BMP);
+				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test.jpg", FILE_FORMAT.JPG);
+				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test.png", FILE_FORMAT.PNG);
 				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test2.gif");
 
 				Label1.Text = "Success save to current directory"; 

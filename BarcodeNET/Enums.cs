@@ -1,0 +1,12 @@
+namespace ValviNex
+{
+	public enum BARCODE_TYPE { CODE128, CODE39, EAN13, UPCA, PDF_417 }
+
+	public enum FILE_FORMAT { GIF, BMP, JPG, PNG }
+
+	public enum ROTATE_ANGLE { NoRotation, ROTATE_90_DEG, ROTATE_180_DEG, ROTATE_270_DEG }
+
+	public enum EXCEPTION_TYPE { NO_EXCEPTION, THROW_EXCEPTION }
+
+	public enum SUPPLEMENTAL_TEXT_STYLE { WITHOUT_TEXT, BELOW_CENTER, Shrink }
+}
