@@ -4,7 +4,7 @@ using ZXing;
 namespace BarcodeNET.Tests
 {
 	/// <summary>Reads a barcode image back with ZXing.Net's reader.</summary>
-	static class Read
+	public static class Read
 	{
 		public static Result Barcode(Bitmap bitmap, bool code39CheckDigit = false)
 		{

@@ -1,0 +1,1 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="BarcodeNETImageServer.ImageServer" %><%@ Register TagPrefix="cc1" Namespace="ValviNex" Assembly="BarcodenetWeb" %><cc1:BarcodeNETWeb id="BarcodeNETWeb1" runat="server" />
