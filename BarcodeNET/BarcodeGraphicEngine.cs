@@ -252,12 +252,13 @@ namespace ValviNex.Barcode.Graphic
 				using (Brush text = new SolidBrush(TextColor))
 				{
 					g.Clear(Color.White);
-					for (int y = 0; y < l.BarsHeight; y++)
+					for (int row = 0; row < s.Main.Height; row++)
 					{
-						int row = y * s.Main.Height / l.BarsHeight;
+						int top = l.BarsHeight * row / s.Main.Height;
+						int height = l.BarsHeight * (row + 1) / s.Main.Height - top;
 						for (int x = 0; x < s.Main.Width; x++)
 							if (s.Main[x, row])
-								g.FillRectangle(bars, l.Left + x * bw, l.BarsTop + y, bw, 1);
+								g.FillRectangle(bars, l.Left + x * bw, l.BarsTop + top, bw, height);
 					}
 					StringFormat center = new StringFormat();
 					center.Alignment = StringAlignment.Center;
@@ -357,7 +358,7 @@ namespace ValviNex.Barcode.Graphic
 			if (s.Error != null)
 				return html.Append("<tr><td style=\"" + font + "\">" + HtmlEncode(s.Error) + "</td></tr></table>").ToString();
 			int bw = Math.Max(1, BarWidth);
-			int barsHeight = Math.Max(Math.Max(1, BarHeight), s.Main.Height * bw);
+			int barsHeight = Measure(s).BarsHeight;
 			bool addOnBelow = s.AddOn != null && SupplementalTextStyle == SUPPLEMENTAL_TEXT_STYLE.BELOW_CENTER;
 			bool addOnAbove = s.AddOn != null && SupplementalTextStyle == SUPPLEMENTAL_TEXT_STYLE.Shrink;
 			if (!string.IsNullOrEmpty(CustomText))
