@@ -158,7 +158,7 @@ namespace ValviNex
             NotifyParentProperty(true), 
 				DesignerSerializationVisibility(DesignerSerializationVisibility.Visible), 
             PersistenceMode(PersistenceMode.Attribute), 
-            DefaultValueAttribute("test"),
+            DefaultValueAttribute(""),
 			    Browsable(true),
             Description("The supplemental barcode encode")
         ]
@@ -210,7 +210,7 @@ namespace ValviNex
             CategoryAttribute("BarcodeNET_Layout"),
 				BindableAttribute (true), 
     	    Browsable(true),
-            DefaultValueAttribute("true"),
+            DefaultValueAttribute(false),
             Description("Hide BarcodeNET")
         ]
         public bool SilentMode
@@ -240,7 +240,7 @@ namespace ValviNex
             set { this.textColor = value; }
         }
 
-        private System.Drawing.Font textFont = new System.Drawing.Font("Arail", 8);
+        private System.Drawing.Font textFont = new System.Drawing.Font("Arial", 8);
         /// <summary>
         /// Text font
         /// </summary>
@@ -264,7 +264,7 @@ namespace ValviNex
         [
             CategoryAttribute("BarcodeNET_Layout"),
 				BindableAttribute (true), 
-    	    DefaultValueAttribute("true"),
+    	    DefaultValueAttribute(true),
             Browsable(true),
             Description("Show text in button")
         ]
@@ -281,7 +281,7 @@ namespace ValviNex
         [
             CategoryAttribute("BarcodeNET_Layout"),
 				BindableAttribute (true), 
-    	    DefaultValueAttribute("false"),
+    	    DefaultValueAttribute(false),
             Browsable(true),
             Description("Show border in outbound")
         ]
@@ -533,7 +533,7 @@ namespace ValviNex
 
             // SilentMode only suppresses the img tag. It is also sent in the query string.
             if (silentMode == false)
-                output.InnerWriter.Write("<img src='" + ImageServerURL + "?" + GetQueryString() + "'>");
+                output.InnerWriter.Write("<img src='" + System.Web.HttpUtility.HtmlAttributeEncode(ImageServerURL + "?" + GetQueryString()) + "'>");
 
             this.RenderEndTag(output);
 
@@ -557,7 +557,7 @@ namespace ValviNex
             public override string GetDesignTimeHtml()
             {
                 if (((BarcodeNETImage)Component).SilentMode == false)
-                    return "<img src='" + ((BarcodeNETImage)Component).ImageServerURL + "?" + ((BarcodeNETImage)Component).GetQueryString() + "'>";
+                    return "<img src='" + System.Web.HttpUtility.HtmlAttributeEncode(((BarcodeNETImage)Component).ImageServerURL + "?" + ((BarcodeNETImage)Component).GetQueryString()) + "'>";
                 else
                     return "Silent Mode";
             }
@@ -572,7 +572,7 @@ namespace ValviNex
                 // property descriptors lets the designer record and persist the new values. Those
                 // sets raise this handler again with member names other than BarcodeType, so it
                 // does not recurse.
-                if (ce.Member.Name == "BarcodeType")
+                if (ce.Member != null && ce.Member.Name == "BarcodeType")
                 {
                     System.ComponentModel.TypeDescriptor.GetProperties(control)["BarcodeText"].SetValue(control, control.GetDefaultBarcodeText(control.BarcodeType));
                     System.ComponentModel.TypeDescriptor.GetProperties(control)["SupplementalText"].SetValue(control, control.GetDefaultSupplementalText(control.BarcodeType));

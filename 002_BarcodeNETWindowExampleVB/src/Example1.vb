@@ -37,8 +37,10 @@ Public Class Example1
             ' Four copies go onto a single page, with i taking the values 0, 2, 4 and 6. Each copy
             ' moves 200 px right and twice the bar height down. With a height of 60 they land at
             ' (0,0), (200,120), (400,240) and (600,360). A fresh bitmap is requested on every
-            ' pass.
-            ev.Graphics.DrawImage(BarcodeNETWindows1.GetBarcodeBitmap(), 100 * i, (i * (BarcodeNETWindows1.BarHeight)))
+            ' pass and disposed once drawn.
+            Using bitmap As Bitmap = BarcodeNETWindows1.GetBarcodeBitmap()
+                ev.Graphics.DrawImage(bitmap, 100 * i, (i * (BarcodeNETWindows1.BarHeight)))
+            End Using
             i += 2
         Loop Until i > 7
 

@@ -59,7 +59,6 @@ Public Class WebForm1
             Dim barcode_list As String() = [Enum].GetNames(GetType(ValviNex.BARCODE_TYPE))
             BarcodeType.DataSource = barcode_list
             BarcodeType.DataBind()
-            BarcodeType_SelectedIndexChanged(BarcodeType, Nothing)
 
             Dim Exception_List As String() = [Enum].GetNames(GetType(ValviNex.EXCEPTION_TYPE))
             ExceptionType.DataSource = Exception_List
@@ -72,7 +71,7 @@ Public Class WebForm1
             Dim rotate_list As String() = [Enum].GetNames(GetType(ValviNex.ROTATE_ANGLE))
             RotateAngle.DataSource = rotate_list
             RotateAngle.DataBind()
-
+            BarcodeType_SelectedIndexChanged(BarcodeType, Nothing)
 
         Else
             SetValue()
@@ -90,7 +89,7 @@ Public Class WebForm1
 
         Dim myStyle As ValviNex.SUPPLEMENTAL_TEXT_STYLE
         Try
-
+            Label1.Text = ""
             Mytype = TypeDescriptor.GetConverter(GetType(ValviNex.BARCODE_TYPE)).ConvertFromString(BarcodeType.SelectedItem.ToString)
 
             BarcodeNETImage1.BarcodeType = Mytype
@@ -125,7 +124,8 @@ Public Class WebForm1
             BarcodeNETImage1.SupplementalTextStyle = myStyle
 
 
-        Catch
+        Catch ex As Exception
+            Label1.Text = ex.Message
         End Try
 
     End Sub
@@ -134,7 +134,8 @@ Public Class WebForm1
 
         Try
             SetValue()
-
+            ' SetValue shows a failed setting in Label1; nothing is saved then.
+            If Label1.Text <> "" Then Exit Sub
             BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.bmp", ValviNex.FILE_FORMAT.BMP)
             BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.jpg", ValviNex.FILE_FORMAT.JPG)
             BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath) & "\\" & "test.png", ValviNex.FILE_FORMAT.PNG)

@@ -52,12 +52,12 @@ Public Class WebForm2
             Dim bts() As String = [Enum].GetNames(GetType(ValviNex.BARCODE_TYPE))
             BarcodeType.DataSource = bts
             BarcodeType.DataBind()
-            ' This must follow DataBind so an item is selected. The handler casts sender to
-            ' DropDownList and ignores e. It runs before ExceptionType is bound.
-            BarcodeType_SelectedIndexChanged(BarcodeType, Nothing)
             Dim ets() As String = [Enum].GetNames(GetType(ValviNex.EXCEPTION_TYPE))
             ExceptionType.DataSource = ets
             ExceptionType.DataBind()
+            ' This must follow DataBind so an item is selected. The handler casts sender to
+            ' DropDownList and ignores e. It runs after every list is bound.
+            BarcodeType_SelectedIndexChanged(BarcodeType, Nothing)
         Else
             ' On postback the form values are applied here, before change or click handlers run,
             ' so those handlers call SetValue again after changing any field.
@@ -66,10 +66,11 @@ Public Class WebForm2
     End Sub
 
     Private Sub SetValue()
-        ' Any exception is swallowed and stops the remaining assignments, while earlier ones stay
-        ' applied. For example, a blank or non-numeric bar height makes Convert.ToInt32 throw, so
-        ' the colours, font and supplemental settings are skipped.
+        ' Any exception stops the remaining assignments, while earlier ones stay applied, and its
+        ' message is shown in Label1. For example, a blank or non-numeric bar height makes
+        ' Convert.ToInt32 throw, so the colours, font and supplemental settings are skipped.
         Try
+            Label1.Text = ""
             'set properties
             BarcodeNETHtml1.BarcodeType = System.ComponentModel.TypeDescriptor.GetConverter( _
                                            GetType(ValviNex.BARCODE_TYPE)).ConvertFromString(BarcodeType.SelectedItem.ToString)
@@ -90,7 +91,8 @@ Public Class WebForm2
             BarcodeNETHtml1.SupplementalText = SupplementalText.Text
             BarcodeNETHtml1.SupplementalTextStyle = System.ComponentModel.TypeDescriptor.GetConverter( _
                                            GetType(ValviNex.SUPPLEMENTAL_TEXT_STYLE)).ConvertFromString(SupplementalTextStyle.SelectedItem.ToString)
-        Catch
+        Catch ex As Exception
+            Label1.Text = ex.Message
         End Try
     End Sub
 

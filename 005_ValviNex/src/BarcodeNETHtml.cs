@@ -77,7 +77,7 @@ namespace ValviNex
 			}
 		}
 
-		[Category("BarcodeNET_Layout"), Description("Hide BarcodeNET"), Browsable(true), DefaultValue("true"), Bindable(true)]
+		[Category("BarcodeNET_Layout"), Description("Hide BarcodeNET"), Browsable(true), DefaultValue(false), Bindable(true)]
 		public bool SilentMode
 		{
 			get
@@ -129,7 +129,7 @@ namespace ValviNex
 			}
 		}
 
-		[Category("BarcodeNET_Core"), Description("The supplemental barcode encode"), Browsable(true), Bindable(true), DefaultValue("test"), DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Visible), PersistenceMode(System.Web.UI.PersistenceMode.Attribute), NotifyParentProperty(true), RefreshProperties(System.ComponentModel.RefreshProperties.Repaint)]
+		[Category("BarcodeNET_Core"), Description("The supplemental barcode encode"), Browsable(true), Bindable(true), DefaultValue(""), DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Visible), PersistenceMode(System.Web.UI.PersistenceMode.Attribute), NotifyParentProperty(true), RefreshProperties(System.ComponentModel.RefreshProperties.Repaint)]
 		public string SupplementalText
 		{
 			get
@@ -196,7 +196,7 @@ namespace ValviNex
 			}
 		}
 
-		[Category("BarcodeNET_Layout"), Description("Show text in button"), Browsable(true), Bindable(true), DefaultValue("true")]
+		[Category("BarcodeNET_Layout"), Description("Show text in button"), Browsable(true), Bindable(true), DefaultValue(true)]
 		public bool ShowBarcodeText
 		{
 			get
@@ -209,7 +209,7 @@ namespace ValviNex
 			}
 		}
 
-		[Category("BarcodeNET_Layout"), Description("Show border in outbound"), Browsable(true), DefaultValue("false"), Bindable(true)]
+		[Category("BarcodeNET_Layout"), Description("Show border in outbound"), Browsable(true), DefaultValue(false), Bindable(true)]
 		public bool ShowBorder
 		{
 			get
@@ -263,13 +263,13 @@ namespace ValviNex
 			// ToArgb gives alpha in the top byte, so the first two hex digits are dropped to leave
 			// RRGGBB without a leading '#'. Example: Black is 0xFF000000, which becomes "ff000000"
 			// and then "000000".
-			this.htmlTextColor = this.TextColor.ToArgb().ToString("x").Remove(0, 2);
+			this.htmlTextColor = this.TextColor.ToArgb().ToString("x8").Remove(0, 2);
 		}
 		private void OnBarcodeColorChanged(System.EventArgs e)
 		{
-			// Same alpha-stripping as the text colour. An opaque colour gives eight hex digits and
-			// leaves six.
-			this.htmlBarcodeColor = this.BarcodeColor.ToArgb().ToString("x").Remove(0, 2);
+			// Same alpha-stripping as the text colour. "x8" always gives eight hex digits, so six
+			// are left even for a transparent colour.
+			this.htmlBarcodeColor = this.BarcodeColor.ToArgb().ToString("x8").Remove(0, 2);
 		}
 		#endregion
 

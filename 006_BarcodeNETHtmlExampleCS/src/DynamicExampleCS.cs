@@ -53,14 +53,14 @@ namespace BarcodeNETHtmlExampleCS
 				string[] types = Enum.GetNames(typeof(BARCODE_TYPE));
 				BarcodeType.DataSource = types;
 				BarcodeType.DataBind();
-				// Called directly to load the default text for the first symbology. The sender
-				// must be the drop-down because the handler casts it, and the null EventArgs is
-				// never read.
-				BarcodeType_SelectedIndexChanged(BarcodeType, null);
 					
 				string[] exceptions = Enum.GetNames(typeof(EXCEPTION_TYPE));
 				ExceptionType.DataSource = exceptions;
 				ExceptionType.DataBind();
+				// Called directly, once every list is bound, to load the default text for the
+				// first symbology. The sender must be the drop-down because the handler casts it,
+				// and the null EventArgs is never read.
+				BarcodeType_SelectedIndexChanged(BarcodeType, null);
 			}
 			else
 				SetValue();
@@ -96,10 +96,12 @@ namespace BarcodeNETHtmlExampleCS
 		}
 		private void SetValue()
 		{
-			// A failing conversion, such as a non-numeric bar height, jumps to the catch.
-			// Properties after that line keep their previous values and the page still renders.
+			// A failing conversion, such as a non-numeric bar height, jumps to the catch, which
+			// shows its message in Label1. Properties after that line keep their previous values
+			// and the page still renders.
 			try
 			{
+				Label1.Text = "";
 				//Set Barcode Type
 				BarcodeNETHtml1.BarcodeType = (BARCODE_TYPE)System.ComponentModel.TypeDescriptor.GetConverter(typeof(BARCODE_TYPE)).ConvertFromString(BarcodeType.SelectedItem.ToString());
 
@@ -139,7 +141,10 @@ namespace BarcodeNETHtmlExampleCS
 				BarcodeNETHtml1.SupplementalText = SupplementalText.Text;
 				BarcodeNETHtml1.SupplementalTextStyle = (SUPPLEMENTAL_TEXT_STYLE)System.ComponentModel.TypeDescriptor.GetConverter(typeof(SUPPLEMENTAL_TEXT_STYLE)).ConvertFromString(SupplementalTexStyle.SelectedItem.ToString());
 			}
-			catch {}
+			catch (Exception ex)
+			{
+				Label1.Text = ex.Message;
+			}
 		}
 
 		private void BarcodeType_SelectedIndexChanged(object sender, System.EventArgs e)

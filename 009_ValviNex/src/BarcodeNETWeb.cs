@@ -41,7 +41,7 @@ namespace ValviNex
 		private SUPPLEMENTAL_TEXT_STYLE supplementalTextStyle = SUPPLEMENTAL_TEXT_STYLE.WITHOUT_TEXT;
 		private int supplementalTextSeparationDistance = 9;
 		private string customText;
-		private Font textFont = new Font("Arail",8);
+		private Font textFont = new Font("Arial",8);
 		private Color textColor;
 		private bool showBarcodeText = true;
 		private bool showBorder = false;
@@ -189,7 +189,7 @@ namespace ValviNex
 
 		[PersistenceMode(PersistenceMode.Attribute),
 		 Description("The supplemental barcode encode"),
-		 Browsable(true), Bindable(true), DefaultValue("test"),
+		 Browsable(true), Bindable(true), DefaultValue(""),
 		 Category("BarcodeNET_Core"),
 		 NotifyParentProperty(true), RefreshProperties(RefreshProperties.All),
 		 DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]
@@ -276,7 +276,7 @@ namespace ValviNex
 			}
 		}
 
-		[DefaultValue("true"), Bindable(true), Browsable(true),
+		[DefaultValue(true), Bindable(true), Browsable(true),
 		 Category("BarcodeNET_Layout"), Description("Show text in button")]
 		public bool ShowBarcodeText
 		{
@@ -291,7 +291,7 @@ namespace ValviNex
 		}
 
 		[Description("Show border in outbound"), Bindable(true),
-		 DefaultValue("false"),
+		 DefaultValue(false),
 		 Category("BarcodeNET_Layout"), Browsable(true)]
 		public bool ShowBorder
 		{
@@ -407,7 +407,7 @@ namespace ValviNex
 			return mbarcodeENGINE.GetBarcodeBitmap(dpiX, dpiY, fileFormat);
 		}
 
-		[Bindable(true), Browsable(true), DefaultValue("true"), 
+		[Bindable(true), Browsable(true), DefaultValue(false), 
 		 Category("BarcodeNET_Layout"), Description("Hide BarcodeNET")]
 		public bool SilentMode
 		{
@@ -466,6 +466,7 @@ namespace ValviNex
 		/// </summary>
 		protected override void OnPreRender(EventArgs e)
 		{
+			base.OnPreRender(e);
 			if(!silentMode)
 			{
 				DrawBarcode();
@@ -486,8 +487,9 @@ namespace ValviNex
 				try
 				{
 					thumbImageFile = Path.GetTempFileName();
+					File.Delete(thumbImageFile);
 					// The preview starts with a GIF extension and is renamed on each redraw to
-					// match FileFormat.
+					// match FileFormat; the empty file that reserved the name is deleted first.
 					thumbImageFile = ChangeFileName(thumbImageFile, FILE_FORMAT.GIF);
 				}
 				catch
@@ -570,7 +572,7 @@ namespace ValviNex
 					TypeDescriptor.GetProperties(barcode.GetType());
 
 				//Reset the texts to the defaults of the new barcode type
-				if(ce.Member.Name == "BarcodeType")
+				if(ce.Member != null && ce.Member.Name == "BarcodeType")
 				{
 					// The texts are set through property descriptors rather than directly, so the
 					// designer records the change and persists it.

@@ -61,11 +61,13 @@ namespace BarcodeNET.Tests
 			BarcodeNETImage image = new BarcodeNETImage();
 			image.ImageServerURL = "http://localhost:8080/App/ImageServer.aspx";
 			image.BarcodeText = "A&B";
+			image.CustomText = "it's";
 			image.RotateAngle = ROTATE_ANGLE.ROTATE_180_DEG;
 			string output = Render(image);
-			Assert.Contains("<img src='http://localhost:8080/App/ImageServer.aspx?BarcodeColor=Black&BarcodeText=A%26B&BarcodeType=CODE128&BarHeight=60&", output);
-			Assert.Contains("&RotateAngle=ROTATE_180_DEG&SilentMode=False&BarWidth=1&", output);
-			Assert.EndsWith("&SupplementalTextStyle=WITHOUT_TEXT'>", output.TrimEnd().Replace("\r", "").Replace("\n</div>", ""));
+			Assert.Contains("<img src='http://localhost:8080/App/ImageServer.aspx?BarcodeColor=Black&amp;BarcodeText=A%26B&amp;BarcodeType=CODE128&amp;BarHeight=60&amp;", output);
+			Assert.Matches("<img src='[^']*&amp;CustomText=it(%27|&#39;)s&amp;[^']*'>", output);
+			Assert.Contains("&amp;RotateAngle=ROTATE_180_DEG&amp;SilentMode=False&amp;BarWidth=1&amp;", output);
+			Assert.EndsWith("&amp;SupplementalTextStyle=WITHOUT_TEXT'>", output.TrimEnd().Replace("\r", "").Replace("\n</div>", ""));
 
 			image.SilentMode = true;
 			Assert.DoesNotContain("<img", Render(image));

@@ -33,7 +33,7 @@ namespace BarcodeNET.Tests
 
 		public static string ImageUrl(string html)
 		{
-			return Regex.Match(html, "<img src='([^']*)'").Groups[1].Value;
+			return WebUtility.HtmlDecode(Regex.Match(html, "<img src='([^']*)'").Groups[1].Value);
 		}
 
 		/// <summary>

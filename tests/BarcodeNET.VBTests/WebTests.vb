@@ -50,5 +50,6 @@ Public Class WebTests
         Assert.Contains("color:#ff0000", html)
         html = Site.PostBack(page, html, "BarHieght", "x", "Button1", "Show")
         Assert.Contains(">123456789012<", html)
+        Assert.Contains(">Input string was not in a correct format.</span>", html)
     End Sub
 End Class

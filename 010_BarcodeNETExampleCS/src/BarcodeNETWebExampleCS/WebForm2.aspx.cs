@@ -51,10 +51,6 @@ namespace BarcodeNETWebExampleCS
 				string [] strBarcodeType = Enum.GetNames(typeof(ValviNex.BARCODE_TYPE)) ; 
 				BarcodeType.DataSource = strBarcodeType; 
 				BarcodeType.DataBind() ; 
-				// DataBind leaves the first barcode type selected, so this fills the text boxes
-				// with that type's defaults. It runs before the exception, format and rotate lists
-				// below are bound.
-				BarcodeType_SelectedIndexChanged(BarcodeType, null) ; 
 
 				//Set up the list on the Page_Load event
 				string [] strExceptionType = Enum.GetNames(typeof(ValviNex.EXCEPTION_TYPE)) ; 
@@ -68,7 +64,9 @@ namespace BarcodeNETWebExampleCS
 				string[] strRotateAngles = Enum.GetNames(typeof(ValviNex.ROTATE_ANGLE));
 				RotateAngle.DataSource = strRotateAngles;
 				RotateAngle.DataBind();
-				
+				// DataBind leaves the first barcode type selected, so this fills the text boxes
+				// with that type's defaults, once every list is bound.
+				BarcodeType_SelectedIndexChanged(BarcodeType, null) ; 
 			}
             else
             {
@@ -79,13 +77,15 @@ namespace BarcodeNETWebExampleCS
 		}
 
 		/// <summary>
-		/// Copies the control values onto the image in this order. The empty catch ends the copy at
-		/// the first failure, leaving every later property at its previous value with no message.
+		/// Copies the control values onto the image in this order. The catch ends the copy at the
+		/// first failure, leaving every later property at its previous value, and shows the
+		/// failure's message in Label1.
 		/// </summary>
 		private void SetValue()
 		{
 		try
 		{
+			Label1.Text = "";
 			BarcodeNETImage1.BarcodeType  = (BARCODE_TYPE)System.ComponentModel.TypeDescriptor.GetConverter(typeof(BARCODE_TYPE)).ConvertFromString(BarcodeType.SelectedItem.ToString()) ;
 			BarcodeNETImage1.ShowBarcodeText  = ShowBarcodeText.Checked;
 			BarcodeNETImage1.SilentMode  = SilentMode.Checked;
@@ -113,8 +113,9 @@ namespace BarcodeNETWebExampleCS
 			BarcodeNETImage1.SupplementalText = SupplementalText.Text ; 
 			BarcodeNETImage1.SupplementalTextStyle = (ValviNex.SUPPLEMENTAL_TEXT_STYLE)System.ComponentModel.TypeDescriptor.GetConverter(typeof(ValviNex.SUPPLEMENTAL_TEXT_STYLE)).ConvertFromString(SupplementalTexStyle.SelectedItem.ToString()) ;
 		}
-		catch
+		catch (Exception ex)
 		{
+			Label1.Text = ex.Message;
 		}
 		}
 
@@ -165,6 +166,8 @@ namespace BarcodeNETWebExampleCS
 			try
 			{
 				SetValue();
+				// SetValue shows a failed setting in Label1; nothing is saved then.
+				if (Label1.Text != "") return;
 				// All four files go to the application's physical root folder.
 				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test.bmp", FILE_FORMAT.BMP);
 				BarcodeNETImage1.SaveToFile(Server.MapPath(Request.ApplicationPath)+"\\test.jpg", FILE_FORMAT.JPG);
