@@ -64,7 +64,7 @@ namespace ValviNex
             set
             {
                 // Values below 1 are raised to 1, so 0 or -3 is stored as 1.
-                if (Convert.ToInt32(value) < 1)
+                if (value < 1)
                     this.barWidth = 1;
                 else
                     this.barWidth = value;
@@ -395,9 +395,8 @@ namespace ValviNex
         /// </summary>
         private ValviNex.Barcode.Graphic.BarcodeGraphicEngine GetBarcodeEngine(BARCODE_TYPE barcodeType)
         {
-            ValviNex.Barcode.Graphic.BarcodeGraphicEngine objBarcode = new ValviNex.Barcode.Graphic.BarcodeGraphicEngine();
             ValviNex.Barcode.Graphic.BarcodeEngine beObject = new ValviNex.Barcode.Graphic.BarcodeEngine();
-            objBarcode = beObject.GetBarcodeGraphicEngine(barcodeType);
+            ValviNex.Barcode.Graphic.BarcodeGraphicEngine objBarcode = beObject.GetBarcodeGraphicEngine(barcodeType);
 
             // The type is set again on the engine after the factory has chosen it.
             objBarcode.BarcodeType = barcodeType;
@@ -566,7 +565,6 @@ namespace ValviNex
             {
                 base.OnComponentChanged(sender, ce);
                 BarcodeNETImage control = (BarcodeNETImage)Component;
-                System.ComponentModel.PropertyDescriptorCollection properties = System.ComponentModel.TypeDescriptor.GetProperties(control.GetType());
                 // Changing BarcodeType overwrites BarcodeText and SupplementalText with that
                 // type's defaults, so any text typed earlier is lost. Setting them through
                 // property descriptors lets the designer record and persist the new values. Those

@@ -38,14 +38,14 @@ Public Class ImageServer
         End If
 
         If Request.QueryString("BarcodeText") <> Nothing Then
-            BarcodeNETWeb1.BarcodeText = CType(Request.QueryString("BarcodeText").ToString, String)
+            BarcodeNETWeb1.BarcodeText = Request.QueryString("BarcodeText").ToString
         End If
         If Request.QueryString("BarHeight") <> Nothing Then
 
-            BarcodeNETWeb1.BarHeight = Convert.ToInt32(CType(Request.QueryString("BarHeight").ToString, String))
+            BarcodeNETWeb1.BarHeight = Convert.ToInt32(Request.QueryString("BarHeight").ToString)
         End If
         If Request.QueryString("CustomText") <> Nothing Then
-            BarcodeNETWeb1.CustomText = CType(Request.QueryString("CustomText").ToString, String)
+            BarcodeNETWeb1.CustomText = Request.QueryString("CustomText").ToString
         End If
 
         If Request.QueryString("IncludeChecksumDigit") <> Nothing Then
@@ -81,7 +81,7 @@ Public Class ImageServer
         End If
 
         If Request.QueryString("BarWidth") <> Nothing Then
-            BarcodeNETWeb1.BarWidth = Convert.ToInt32(CType(Request.QueryString("BarWidth").ToString, String))
+            BarcodeNETWeb1.BarWidth = Convert.ToInt32(Request.QueryString("BarWidth").ToString)
         End If
 
         If Request.QueryString("ExceptionType") <> Nothing Then
@@ -89,7 +89,7 @@ Public Class ImageServer
         End If
 
         If Request.QueryString("SupplementalText") <> Nothing Then
-            BarcodeNETWeb1.SupplementalText = CType(Request.QueryString("SupplementalText").ToString, String)
+            BarcodeNETWeb1.SupplementalText = Request.QueryString("SupplementalText").ToString
         End If
 
         If Request.QueryString("SupplementalTextStyle") <> Nothing Then

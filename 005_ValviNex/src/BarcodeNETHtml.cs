@@ -282,8 +282,7 @@ namespace ValviNex
 			}
 			public override object ConvertTo(System.ComponentModel.ITypeDescriptorContext context, System.Globalization.CultureInfo culture, object value, System.Type destinationType)
 			{
-				object retval = base.ConvertTo(context, culture, value, destinationType);
-				return retval;
+				return base.ConvertTo(context, culture, value, destinationType);
 			}
 		}
 
@@ -328,8 +327,7 @@ namespace ValviNex
 		/// <returns>Barcode Graphic Engine</returns>
 		private BarcodeGraphicEngine GetBarcodeEngine(BARCODE_TYPE barcodeType)
 		{
-			BarcodeGraphicEngine engine = new BarcodeGraphicEngine();
-			engine = new BarcodeEngine().GetBarcodeGraphicEngine(barcodeType);
+			BarcodeGraphicEngine engine = new BarcodeEngine().GetBarcodeGraphicEngine(barcodeType);
 			engine.BarcodeType = barcodeType;
 			engine.BarcodeColor = this.barcodeColor;
 			engine.BarHeight = this.barHeight;
@@ -396,24 +394,25 @@ namespace ValviNex
 			/// </summary>
 			public override string GetDesignTimeHtml()
 			{
-				BarcodeGraphicEngine engine = new BarcodeEngine().GetBarcodeGraphicEngine(((BarcodeNETHtml)this.Component).BarcodeType);
-				engine.BarcodeType = ((BarcodeNETHtml)this.Component).BarcodeType;
-				engine.BarcodeColor = ((BarcodeNETHtml)this.Component).BarcodeColor;
-				engine.BarHeight = ((BarcodeNETHtml)this.Component).BarHeight;
-				engine.TextColor = ((BarcodeNETHtml)this.Component).TextColor;
-				engine.ShowBorder = ((BarcodeNETHtml)this.Component).ShowBorder;
-				engine.ShowBarcodeText = ((BarcodeNETHtml)this.Component).ShowBarcodeText;
-				engine.CustomText = ((BarcodeNETHtml)this.Component).CustomText;
-				engine.BarcodeText = ((BarcodeNETHtml)this.Component).BarcodeText;
-				engine.TextFont = ((BarcodeNETHtml)this.Component).TextFont;
-				engine.IncludeChecksumDigit = ((BarcodeNETHtml)this.Component).IncludeChecksumDigit;
-				engine.ExceptionType = ((BarcodeNETHtml)this.Component).ExceptionType;
-				engine.SupplementalText = ((BarcodeNETHtml)this.Component).SupplementalText;
-				engine.SupplementalTextStyle = ((BarcodeNETHtml)this.Component).SupplementalTextStyle;
+				BarcodeNETHtml control = (BarcodeNETHtml)this.Component;
+				BarcodeGraphicEngine engine = new BarcodeEngine().GetBarcodeGraphicEngine(control.BarcodeType);
+				engine.BarcodeType = control.BarcodeType;
+				engine.BarcodeColor = control.BarcodeColor;
+				engine.BarHeight = control.BarHeight;
+				engine.TextColor = control.TextColor;
+				engine.ShowBorder = control.ShowBorder;
+				engine.ShowBarcodeText = control.ShowBarcodeText;
+				engine.CustomText = control.CustomText;
+				engine.BarcodeText = control.BarcodeText;
+				engine.TextFont = control.TextFont;
+				engine.IncludeChecksumDigit = control.IncludeChecksumDigit;
+				engine.ExceptionType = control.ExceptionType;
+				engine.SupplementalText = control.SupplementalText;
+				engine.SupplementalTextStyle = control.SupplementalTextStyle;
 
 				// Silent mode shows a plain placeholder at design time so the control stays
 				// visible on the page.
-				if (((BarcodeNETHtml)this.Component).SilentMode)
+				if (control.SilentMode)
 					return "Silent Mode";
 				else
 					return engine.DrawBarcodeHtml();
@@ -424,7 +423,6 @@ namespace ValviNex
 				base.OnComponentChanged(sender, ce);
 				BarcodeNETHtml component = (BarcodeNETHtml)this.Component;
 
-				PropertyDescriptorCollection props = TypeDescriptor.GetProperties(component.GetType());
 				// Member is null when the whole component changed. Only a BarcodeType change
 				// resets the default texts.
 				if (ce.Member != null && ce.Member.Name == "BarcodeType")

@@ -46,7 +46,7 @@ namespace BarcodeNETToolBoxDll
 
         // get toolbox window
         EnvDTE.Window toolboxWin = dte.Windows.Item(
-          "{B1E99781-AB81-11D0-B683-00AA00A3EE26}");
+          EnvDTE.Constants.vsWindowKindToolbox);
         EnvDTE.ToolBox toolbox =
           (EnvDTE.ToolBox)toolboxWin.Object;
 
@@ -62,8 +62,7 @@ namespace BarcodeNETToolBoxDll
         EnvDTE.ToolBoxTab toolboxTab = toolboxTabs.Add(TabName);
         toolboxTab.Activate();
 
-        string FullPath = "";
-        FullPath = Path.Combine(ToolBoxDllPath, "BarcodenetWindows.dll");
+        string FullPath = Path.Combine(ToolBoxDllPath, "BarcodenetWindows.dll");
         toolboxTab.ToolBoxItems.Add("BarcodeNETWindows", FullPath, EnvDTE.vsToolBoxItemFormat.vsToolBoxItemFormatDotNETComponent);
 
         FullPath = Path.Combine(ToolBoxDllPath, "BarcodenetHTML.dll");
@@ -103,7 +102,7 @@ namespace BarcodeNETToolBoxDll
         
         // get toolbox window
         EnvDTE.Window toolboxWin = dte.Windows.Item(
-          "{B1E99781-AB81-11D0-B683-00AA00A3EE26}");
+          EnvDTE.Constants.vsWindowKindToolbox);
         EnvDTE.ToolBox	toolbox = 
           (EnvDTE.ToolBox) toolboxWin.Object;
 
@@ -134,8 +133,7 @@ namespace BarcodeNETToolBoxDll
         if (VSType == null)
           return null;
         
-        object VS = Activator.CreateInstance(VSType, true);
-        return VS;
+        return Activator.CreateInstance(VSType, true);
       }
       catch
       {

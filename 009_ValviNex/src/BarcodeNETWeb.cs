@@ -128,7 +128,7 @@ namespace ValviNex
 			set
 			{
 				// Any value below 1 is stored as 1, so 0 or -5 both give one-point bars.
-				if (Convert.ToInt32(value) < 1)
+				if (value < 1)
 				{
 					barWidth = 1;
 				}
@@ -339,10 +339,9 @@ namespace ValviNex
 		/// </summary>
 		private BarcodeGraphicEngine GetBarcodeEngine(BARCODE_TYPE barcodeType)
 		{
-			BarcodeGraphicEngine objBarcodeGraphicEngine = new BarcodeGraphicEngine();
 			// The engine comes from the factory for the given type; every control setting is then
 			// copied onto it.
-			objBarcodeGraphicEngine = new BarcodeEngine().GetBarcodeGraphicEngine(barcodeType);
+			BarcodeGraphicEngine objBarcodeGraphicEngine = new BarcodeEngine().GetBarcodeGraphicEngine(barcodeType);
 
 			objBarcodeGraphicEngine.BarcodeType = barcodeType;
 			objBarcodeGraphicEngine.BarcodeColor = barcodeColor;
@@ -507,33 +506,34 @@ namespace ValviNex
 
 			public override string GetDesignTimeHtml()    
 			{ 
+				BarcodeNETWeb control = (BarcodeNETWeb)this.Component;
 				BarcodeGraphicEngine objBarcodeGraphicEngine = new BarcodeGraphicEngine();
-				objBarcodeGraphicEngine.BarcodeType = ((BarcodeNETWeb)this.Component).BarcodeType;
+				objBarcodeGraphicEngine.BarcodeType = control.BarcodeType;
 
-				objBarcodeGraphicEngine.BarcodeColor = ((BarcodeNETWeb)this.Component).BarcodeColor;
-				objBarcodeGraphicEngine.BarHeight = ((BarcodeNETWeb)this.Component).BarHeight;
-				objBarcodeGraphicEngine.TextFont = ((BarcodeNETWeb)this.Component).TextFont;
-				objBarcodeGraphicEngine.TextColor = ((BarcodeNETWeb)this.Component).TextColor;
-				objBarcodeGraphicEngine.ShowBorder = ((BarcodeNETWeb)this.Component).ShowBorder;
-				objBarcodeGraphicEngine.ShowBarcodeText = ((BarcodeNETWeb)this.Component).ShowBarcodeText;
-				objBarcodeGraphicEngine.CustomText = ((BarcodeNETWeb)this.Component).CustomText;
-				objBarcodeGraphicEngine.BarcodeText = ((BarcodeNETWeb)this.Component).BarcodeText;
-				objBarcodeGraphicEngine.BarWidth = ((BarcodeNETWeb)this.Component).BarWidth;
-				objBarcodeGraphicEngine.IncludeChecksumDigit = ((BarcodeNETWeb)this.Component).IncludeChecksumDigit;
-				objBarcodeGraphicEngine.RotateAngle = ((BarcodeNETWeb)this.Component).RotateAngle;
-				objBarcodeGraphicEngine.ExceptionType = ((BarcodeNETWeb)this.Component).ExceptionType;
-				objBarcodeGraphicEngine.SupplementalText = ((BarcodeNETWeb)this.Component).SupplementalText;
-				objBarcodeGraphicEngine.SupplementalTextStyle = ((BarcodeNETWeb)this.Component).SupplementalTextStyle;
+				objBarcodeGraphicEngine.BarcodeColor = control.BarcodeColor;
+				objBarcodeGraphicEngine.BarHeight = control.BarHeight;
+				objBarcodeGraphicEngine.TextFont = control.TextFont;
+				objBarcodeGraphicEngine.TextColor = control.TextColor;
+				objBarcodeGraphicEngine.ShowBorder = control.ShowBorder;
+				objBarcodeGraphicEngine.ShowBarcodeText = control.ShowBarcodeText;
+				objBarcodeGraphicEngine.CustomText = control.CustomText;
+				objBarcodeGraphicEngine.BarcodeText = control.BarcodeText;
+				objBarcodeGraphicEngine.BarWidth = control.BarWidth;
+				objBarcodeGraphicEngine.IncludeChecksumDigit = control.IncludeChecksumDigit;
+				objBarcodeGraphicEngine.RotateAngle = control.RotateAngle;
+				objBarcodeGraphicEngine.ExceptionType = control.ExceptionType;
+				objBarcodeGraphicEngine.SupplementalText = control.SupplementalText;
+				objBarcodeGraphicEngine.SupplementalTextStyle = control.SupplementalTextStyle;
 
 				// The previous preview is deleted before the extension changes, so a format change
 				// does not leave the old file behind under its old name.
 				System.IO.File.Delete(thumbImageFile);
-				thumbImageFile = ChangeFileName(thumbImageFile, ((BarcodeNETWeb)this.Component).FileFormat);
-				((BarcodeNETWeb)this.Component).SaveToFile(thumbImageFile, ((BarcodeNETWeb)this.Component).FileFormat);
+				thumbImageFile = ChangeFileName(thumbImageFile, control.FileFormat);
+				control.SaveToFile(thumbImageFile, control.FileFormat);
 				
 				// The preview file is written even in silent mode; only the returned markup
 				// differs.
-				if(!((BarcodeNETWeb)this.Component).silentMode)
+				if(!control.silentMode)
 				{
 					// The img tag points straight at the local temp path, which only resolves
 					// inside the design surface.
