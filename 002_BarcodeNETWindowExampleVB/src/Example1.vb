@@ -50,8 +50,8 @@ Public Class Example1
 
     End Sub
     Private Sub Example1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        Dim barcodeTypes As String() = [Enum].GetNames(GetType(SUPPLEMENTAL_TEXT_STYLE))
-        SupplementalTextStyle.DataSource = barcodeTypes
+        Dim supplementalTextStyles As String() = [Enum].GetNames(GetType(SUPPLEMENTAL_TEXT_STYLE))
+        SupplementalTextStyle.DataSource = supplementalTextStyles
         Dim Angles As String() = [Enum].GetNames(GetType(ROTATE_ANGLE))
         comboBox3.DataSource = Angles
 

@@ -1,1 +1,1 @@
-<%@ Page Language="C#" AutoEventWireup="false" Inherits="BarcodeNETexampleCS.ImageServer" %><%@ Register TagPrefix="cc1" Namespace="ValviNex" Assembly="BarcodenetWeb" %><cc1:BarcodeNETWeb id="BarcodeNETWeb1" runat="server" />
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="BarcodeNETExampleCS.ImageServer" %><%@ Register TagPrefix="cc1" Namespace="ValviNex" Assembly="BarcodenetWeb" %><cc1:BarcodeNETWeb id="BarcodeNETWeb1" runat="server" />

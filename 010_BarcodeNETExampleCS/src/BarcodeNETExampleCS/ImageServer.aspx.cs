@@ -1,4 +1,4 @@
-namespace BarcodeNETexampleCS
+namespace BarcodeNETExampleCS
 {
 
 	using System;
