@@ -1,13 +1,13 @@
 #!/usr/bin/env bash
 # Serves the five web apps with mono-fastcgi-server4 behind nginx on 127.0.0.1:8080, each at
-# /<folder name without its number>/. Ctrl-C (or TERM) stops both.
+# /<folder name>/. Ctrl-C (or TERM) stops both.
 set -eu
 root=$(cd "$(dirname "$0")" && pwd)
 run=$(mktemp -d)
 export MONO_IOMAP=all
 apps=""
-for dir in 003_BarcodeNETWebExampleVB 004_BarcodeNETHtmlExampleVB 006_BarcodeNETHtmlExampleCS 007_BarcodeNETImageServer 010_BarcodeNETExampleCS; do
-  apps="$apps,/${dir#*_}/:$root/$dir/src/"
+for dir in BarcodeNETWebExampleVB BarcodeNETHtmlExampleVB BarcodeNETHtmlExampleCS BarcodeNETImageServer BarcodeNETExampleCS; do
+  apps="$apps,/$dir/:$root/$dir/"
 done
 cat > "$run/nginx.conf" <<CONF
 worker_processes 1;

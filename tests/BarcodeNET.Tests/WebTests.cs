@@ -38,7 +38,7 @@ namespace BarcodeNET.Tests
 			html = Site.PostBack(page, html, "BarHieght", "tall", "Button1", "Show");
 			Assert.Equal("123456789012", Read.Text(Site.Image(Site.ImageUrl(html), out type)));
 
-			string folder = Path.Combine(Repo, "010_BarcodeNETExampleCS/src");
+			string folder = Path.Combine(Repo, "BarcodeNETExampleCS");
 			foreach (string file in new[] { "test.bmp", "test.jpg", "test.png", "test2.gif" })
 				File.Delete(Path.Combine(folder, file));
 			html = Site.PostBack(page, html, "BarHieght", "60", "FileFormat", "GIF", "Button2", "Save");

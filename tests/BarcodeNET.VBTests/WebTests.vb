@@ -27,7 +27,7 @@ Public Class WebTests
         html = Site.PostBack(page, html, "BarHieght", "", "Button1", "Show")
         Assert.Equal("1234567890128", Read.Text(Site.Image(Site.ImageUrl(html), type)))
 
-        Dim folder = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../003_BarcodeNETWebExampleVB/src"))
+        Dim folder = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../BarcodeNETWebExampleVB"))
         For Each name In {"test.bmp", "test.jpg", "test.png", "test2.gif"}
             File.Delete(Path.Combine(folder, name))
         Next
