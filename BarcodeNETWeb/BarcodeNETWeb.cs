@@ -323,9 +323,9 @@ namespace ValviNex
 		{
 			// The content type must be set before the engine writes image bytes to the response
 			// stream.
-			BarcodeGraphicEngine mbarcodeENGINE = GetBarcodeEngine();
+			BarcodeGraphicEngine engine = GetBarcodeEngine();
 			Page.Response.ContentType = MapImageContentType(fileFormat);		
-			mbarcodeENGINE.DrawBarcode(Page.Response.OutputStream);
+			engine.DrawBarcode(Page.Response.OutputStream);
 		}
 		
 		private BarcodeGraphicEngine GetBarcodeEngine()
@@ -374,20 +374,20 @@ namespace ValviNex
 		/// </summary>
 		public void SaveToFile(string fileName, FILE_FORMAT fileFormat)
 		{
-			BarcodeGraphicEngine mbarcodeENGINE = GetBarcodeEngine();
-			mbarcodeENGINE.SaveToFile(fileName, fileFormat);
+			BarcodeGraphicEngine engine = GetBarcodeEngine();
+			engine.SaveToFile(fileName, fileFormat);
 		}
 
 		public Bitmap GetBarcodeBitmap()
 		{
-			BarcodeGraphicEngine mbarcodeENGINE = GetBarcodeEngine();
-			return mbarcodeENGINE.GetBarcodeBitmap();
+			BarcodeGraphicEngine engine = GetBarcodeEngine();
+			return engine.GetBarcodeBitmap();
 		}
 
 		public Bitmap GetBarcodeBitmap(float dpiX, float dpiY)
 		{
-			BarcodeGraphicEngine mbarcodeENGINE = GetBarcodeEngine();
-			return mbarcodeENGINE.GetBarcodeBitmap(dpiX, dpiY);
+			BarcodeGraphicEngine engine = GetBarcodeEngine();
+			return engine.GetBarcodeBitmap(dpiX, dpiY);
 		}
 
 		/// <summary>
@@ -396,14 +396,14 @@ namespace ValviNex
 		/// </summary>
 		public byte[] GetBarcodeBitmap(FILE_FORMAT fileFormat)
 		{
-			BarcodeGraphicEngine mbarcodeENGINE = GetBarcodeEngine();
-			return mbarcodeENGINE.GetBarcodeBitmap(fileFormat);
+			BarcodeGraphicEngine engine = GetBarcodeEngine();
+			return engine.GetBarcodeBitmap(fileFormat);
 		}
 
 		public byte[] GetBarcodeBitmap(float dpiX, float dpiY, FILE_FORMAT fileFormat)
 		{
-			BarcodeGraphicEngine mbarcodeENGINE = GetBarcodeEngine();
-			return mbarcodeENGINE.GetBarcodeBitmap(dpiX, dpiY, fileFormat);
+			BarcodeGraphicEngine engine = GetBarcodeEngine();
+			return engine.GetBarcodeBitmap(dpiX, dpiY, fileFormat);
 		}
 
 		[Bindable(true), Browsable(true), DefaultValue(false), 
@@ -422,14 +422,14 @@ namespace ValviNex
 
 		public string GetDefaultBarcodeText(BARCODE_TYPE barcodeType)
 		{
-			BarcodeGraphicEngine mbarcodeENGINE = GetBarcodeEngine(barcodeType);
-			return mbarcodeENGINE.GetDefaultBarcodeText();
+			BarcodeGraphicEngine engine = GetBarcodeEngine(barcodeType);
+			return engine.GetDefaultBarcodeText();
 		}
 
 		public string GetDefaultSupplementalText(BARCODE_TYPE barcodeType)
 		{
-			BarcodeGraphicEngine mbarcodeENGINE = GetBarcodeEngine(barcodeType);
-			return mbarcodeENGINE.GetDefaultSupplementalText();
+			BarcodeGraphicEngine engine = GetBarcodeEngine(barcodeType);
+			return engine.GetDefaultSupplementalText();
 		}
 
 		/// <summary>
